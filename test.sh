@@ -7,7 +7,7 @@ set -m
 ./serve.sh > serve.log 2>&1 &
 trap "kill -- -$!" EXIT
 until curl -sf "http://127.0.0.1:$PORT/ViewTour.aspx" > /dev/null; do
-    kill -0 $! 2> /dev/null || { cat serve.log; exit 1; }
+    [ $SECONDS -lt 300 ] && kill -0 $! 2> /dev/null || { cat serve.log; exit 1; }
     sleep 1
 done
 dotnet test tests
