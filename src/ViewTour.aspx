@@ -14,11 +14,11 @@
                 window.close();
             }
 
-            // Steps to the next of the three steps, back to the first after the last.
+            // Steps to the next step of VMenu, back to the first after the last.
             function Next_Step() {
-                tourStep = (tourStep + 1) % 3;
-                document.getElementById('<%= Image1.ClientID %>').src = 'images/step' + (tourStep + 1) + '.png';
                 var items = document.getElementById('<%= VMenu.ClientID %>').getElementsByTagName('li');
+                tourStep = (tourStep + 1) % items.length;
+                document.getElementById('<%= Image1.ClientID %>').src = 'images/step' + (tourStep + 1) + '.png';
                 for (var i = 0; i < items.length; i++) {
                     items[i].className = (i == tourStep) ? 'current' : '';
                 }
