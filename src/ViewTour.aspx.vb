@@ -21,10 +21,9 @@ Partial Public Class help_tips_viewtour
         ' Hides the tour for this session only.
         Session("ShowTour") = False
 
-        Dim sbJavascript As String = "Close_Window();"
         ' ScriptManager, not ClientScript, so the close script also runs after an AJAX partial
         ' postback.
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "CloseWindow", sbJavascript.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "CloseWindow", "Close_Window();", True)
 
     End Sub
 
@@ -34,8 +33,7 @@ Partial Public Class help_tips_viewtour
         Common.DismissTour()
         Session("ShowTour") = False
 
-        Dim sbJavascript As String = "Close_Window();"
-        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "CloseWindow", sbJavascript.ToString(), True)
+        ScriptManager.RegisterStartupScript(Me, Me.GetType(), "CloseWindow", "Close_Window();", True)
 
     End Sub
 
